@@ -9,6 +9,7 @@ Module MTimeCheck
     Private Declare Function sShowCountDownDialog Lib "btm64si.dll" (ByVal szProgramID As String, ByVal sMode As String) As Boolean
     Private Declare Function swRegularLicenseCheck2 Lib "btm64si.dll" (ByVal szProgramID As String) As Boolean
     Private Declare Function sEnviromentInitialize Lib "btm64si.dll" (ByVal szProgramID As String, ByVal szTrialOnly As String, ByVal szTarget As String, ByVal szUseDay As String) As Boolean
+    Private Declare Function sLicenseReturn Lib "btm64si.dll" (ByVal szProgramID As String) As Boolean
 
     'ステータス番号よよくよく考えて使うこと。
     '値が何であろうと最終的に問題なければ0が返ります。
@@ -110,6 +111,27 @@ Module MTimeCheck
         End Try
 
     End Function
+
+    '残期間表示: ライセンスの残期間をカウントダウン画面で表示する
+    Public Sub Lkcheck()
+        Try
+            If sShowCountDownDialog(PROGRAM_ID, "0") Then Exit Sub
+        Catch
+        End Try
+        MsgBox("ライセンスの取得ができませんでした。", vbExclamation, "ＣＡＤ便利ツール")
+    End Sub
+
+    'ライセンス返却
+    Public Sub Henkyaku()
+        Try
+            If sLicenseReturn(PROGRAM_ID) Then
+                MsgBox("ライセンスを返却しました。", vbInformation, "ＣＡＤ便利ツール")
+                Exit Sub
+            End If
+        Catch
+        End Try
+        MsgBox("ライセンスの返却ができませんでした。", vbExclamation, "ＣＡＤ便利ツール")
+    End Sub
 
     Private Function NeedShowCountDown(ByVal lastCheckdate As Date) As Boolean
         Return (CDate(Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")) - lastCheckdate.Date).Days > 0

@@ -317,6 +317,16 @@ Partial Public Class SwAddin
 
     End Sub
 
+    Sub AttachSWEvents()
+
+        SwEventPtr = iSwApp
+        openDocs = New Hashtable
+        AddHandler SwEventPtr.ActiveDocChangeNotify, AddressOf Me.SldWorks_ActiveDocChangeNotify
+        AddHandler SwEventPtr.DocumentLoadNotify, AddressOf Me.SldWorks_DocumentLoadNotify
+        AddHandler SwEventPtr.FileNewNotify2, AddressOf Me.SldWorks_FileNewNotify2
+
+    End Sub
+
     Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
 
 
