@@ -162,7 +162,7 @@ Friend Class Frm_初期画面
             Vari = FilePath
             ' This strips the folder and the 4-character extension to get the set name, e.g.
             ' "D:\lists\set1.lst" gives "set1".
-            lcntr = InStrRev(Vari, "\")
+            lcntr = InStrRev(Vari, IO.Path.DirectorySeparatorChar)
             Vari = Microsoft.VisualBasic.Right(Vari, Len(Vari) - lcntr)
             Vari = Microsoft.VisualBasic.Left(Vari, Len(Vari) - 4)
 
@@ -287,7 +287,7 @@ Friend Class Frm_初期画面
 
                 Dim Vari As String
                 Vari = SaveFileDialog1.FileName
-                lcntr = InStrRev(Vari, "\")
+                lcntr = InStrRev(Vari, IO.Path.DirectorySeparatorChar)
                 ' TypStr becomes the list's folder and is stored as ListPath, so the next open or
                 ' save dialog starts there.
                 TypStr = Microsoft.VisualBasic.Left(Vari, lcntr - 1)
@@ -516,9 +516,9 @@ Friend Class Frm_初期画面
                     Continue For
                 End If
 
-                ' The path is split at the last backslash into folder (column 1) and name (column
-                ' 0).
-                lcntr2 = InStrRev(WrkFname, "\")
+                ' The path is split at the last path separator into folder (column 1) and name
+                ' (column 0).
+                lcntr2 = InStrRev(WrkFname, IO.Path.DirectorySeparatorChar)
                 WorkSt = Microsoft.VisualBasic.Left(WrkFname, lcntr2 - 1)
 
                 Vari = Microsoft.VisualBasic.Right(WrkFname, Len(WrkFname) - lcntr2)
@@ -934,7 +934,7 @@ Friend Class Frm_初期画面
                 Continue For
             End If
 
-            lcntr2 = InStrRev(WrkFname, "\")
+            lcntr2 = InStrRev(WrkFname, IO.Path.DirectorySeparatorChar)
             Fol = Microsoft.VisualBasic.Left(WrkFname, lcntr2 - 1)
 
             File = Microsoft.VisualBasic.Right(WrkFname, Len(WrkFname) - lcntr2)
