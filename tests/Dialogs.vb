@@ -35,6 +35,11 @@ Friend Module Dialogs
         Return found
     End Function
 
+    Private Sub Hidden(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler CType(sender, Form).VisibleChanged, AddressOf Hidden
+        If sender Is Answered Then Answered = Nothing
+    End Sub
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         If Pending.Count = 0 Then
             Ticker.Stop()
@@ -43,9 +48,17 @@ Friend Module Dialogs
         Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
         If top Is Nothing OrElse top Is Answered Then Exit Sub
         Answered = top
+        ' A window shown again (a file window is) counts as new once it has been hidden.
+        AddHandler top.VisibleChanged, AddressOf Hidden
         ' A message box draws its text itself and keeps it in a field.
         Dim message = top.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Seen.Add(top.Text & ": " & If(message IsNot Nothing, message.GetValue(top), String.Join(" ", FindAll(Of Label)(top).Select(Function(l) l.Text))))
-        Pending.Dequeue()(top)
+        Try
+            Pending.Dequeue()(top)
+        Catch ex As Exception
+            ' An answer that fails leaves the window as it is: close it, so that the test goes on to fail.
+            Seen.Add("unanswered: " & ex.Message)
+            top.Close()
+        End Try
     End Sub
 End Module

@@ -210,7 +210,8 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Private Function FindDocument(ByVal Name As String) As ModelDoc2
-            Return Documents.Find(Function(d) String.Equals(d.PathName, Name, StringComparison.OrdinalIgnoreCase) OrElse d.GetTitle() = Name)
+            ' Paths are compared as Windows compares them: "\" for "/" and any case.
+            Return Documents.Find(Function(d) String.Equals(d.PathName.Replace("\"c, "/"c), Name.Replace("\"c, "/"c), StringComparison.OrdinalIgnoreCase) OrElse d.GetTitle() = Name)
         End Function
 
         ''' <summary>The export preferences now in force, one "number=value" a line.</summary>
