@@ -34,7 +34,9 @@ Public MustInherit Class MainWindowTest
         ConvertFile.Frm_Main.Dispose()
     End Sub
 
+    ''' <summary>Opens the main window as PririmexRH3D does, past its licence check.</summary>
     Friend Function OpenMain() As Frm_初期画面
+        ConvertFile.g_LoadSW1 = False
         Dim main As Frm_初期画面 = ConvertFile.Frm_Main
         main.Show()
         Application.DoEvents()

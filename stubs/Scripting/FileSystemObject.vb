@@ -1,6 +1,6 @@
 ' Replacement for the Windows Scripting.FileSystemObject as EvreTec uses it: GetFolder, CreateFolder,
 ' a folder's Files, SubFolders, Path and Name, and a file's Name, over the real file system.
-' Windows paths with "\" are accepted.
+' Windows paths with "\" are accepted; entries come in name order, as on Windows.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -49,13 +49,13 @@ Namespace Scripting
 
         Public ReadOnly Property Files As List(Of File)
             Get
-                Return New List(Of FileInfo)(m_Info.GetFiles()).ConvertAll(Function(f) New File(f))
+                Return m_Info.GetFiles().OrderBy(Function(f) f.Name, StringComparer.OrdinalIgnoreCase).Select(Function(f) New File(f)).ToList()
             End Get
         End Property
 
         Public ReadOnly Property SubFolders As List(Of Folder)
             Get
-                Return New List(Of DirectoryInfo)(m_Info.GetDirectories()).ConvertAll(Function(d) New Folder(d))
+                Return m_Info.GetDirectories().OrderBy(Function(d) d.Name, StringComparer.OrdinalIgnoreCase).Select(Function(d) New Folder(d)).ToList()
             End Get
         End Property
     End Class
