@@ -863,7 +863,8 @@ L2:
 
         'Paraの変換設定をiniから取得 2009.01.28 start 
         Stmp = GetIniInfo.GetIniString("Option", "PARAVER", My.Application.Info.DirectoryPath & "\SetDefault.ini")
-        Me.ParaVerC.Text = Stmp
+        ' Selected by its text; no match leaves no selection (setting Text does not, under Mono).
+        Me.ParaVerC.SelectedIndex = Me.ParaVerC.FindStringExact(Stmp)
         If Me.ParaVerC.Text = "" Then
             ' When the saved version matches no list item, the second entry, "26.0", is selected.
             Me.ParaVerC.SelectedIndex = 1

@@ -53,12 +53,16 @@ Friend Module Dialogs
         ' A message box draws its text itself and keeps it in a field.
         Dim message = top.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Seen.Add(top.Text & ": " & If(message IsNot Nothing, message.GetValue(top), String.Join(" ", FindAll(Of Label)(top).Select(Function(l) l.Text))))
-        Try
-            Pending.Dequeue()(top)
-        Catch ex As Exception
-            ' An answer that fails leaves the window as it is: close it, so that the test goes on to fail.
-            Seen.Add("unanswered: " & ex.Message)
-            top.Close()
-        End Try
+        ' The answer runs after this tick, so that windows it opens in turn are answered too.
+        Dim answer As Action(Of Form) = Pending.Dequeue()
+        top.BeginInvoke(New Action(Sub()
+                                       Try
+                                           answer(top)
+                                       Catch ex As Exception
+                                           ' An answer that fails leaves the window as it is: close it, so that the test goes on to fail.
+                                           Seen.Add("unanswered: " & ex.Message)
+                                           top.Close()
+                                       End Try
+                                   End Sub))
     End Sub
 End Module
