@@ -90,6 +90,7 @@ Public Class ConvertTests
         Convert(main, Sub(o)
                           o.OP_5.PerformClick()
                           o.Cmb_Solid.Text = "境界ｻｰﾌｪｽ"
+                          o.Cmb_Wire.Text = "B-スプライン"
                       End Sub, Dialogs.Press("No"))
 
         StringAssert.Contains("format=IGES", Output("a.igs"))
@@ -107,7 +108,7 @@ Public Class ConvertTests
         Assert.IsFalse(main.T_Msg.Visible)
         Assert.IsTrue(main.m22.Enabled AndAlso main.Toolbar1.Items(7).Enabled)
         StringAssert.Contains("Format3D=6", IniText())
-        StringAssert.Contains("IGESCmb1=境界ｻｰﾌｪｽ", IniText())
+        StringAssert.Contains("IGESCmb1=境界ｻｰﾌｪｽ" & vbCrLf & "IGESCmb2=B-スプライン" & vbCrLf & "IGESCmb3=", IniText())
     End Sub
 
     <Test>
