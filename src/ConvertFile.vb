@@ -19,11 +19,14 @@ Module ConvertFile
 
     Private m_Frm_Main As Frm_初期画面
 
-    ''' <summary>The one main window, kept between runs.</summary>
+    ''' <summary>The one main window, kept between runs; a size not yet kept is its smallest.</summary>
     Public ReadOnly Property Frm_Main() As Frm_初期画面
         Get
             If m_Frm_Main Is Nothing OrElse m_Frm_Main.IsDisposed Then
                 m_Frm_Main = New Frm_初期画面
+                ' Mono does not hold a form to its MinimumSize, so a run's first opening starts there.
+                If g_Width = 0 Then g_Width = m_Frm_Main.MinimumSize.Width
+                If g_Height = 0 Then g_Height = m_Frm_Main.MinimumSize.Height
             End If
             Return m_Frm_Main
         End Get

@@ -123,6 +123,17 @@ Public Class ListTests
     End Sub
 
     <Test>
+    Public Sub FirstOpeningInARunIsAtLeastTheMinimumSize()
+        GetIniInfo.g_Width = 0
+        GetIniInfo.g_Height = 0
+        ConvertFile.Frm_Main.Height = GetIniInfo.g_Height
+        ConvertFile.Frm_Main.Width = GetIniInfo.g_Width
+        Dim main = OpenMain()
+        Assert.GreaterOrEqual(main.Width, main.MinimumSize.Width)
+        Assert.GreaterOrEqual(main.Height, main.MinimumSize.Height)
+    End Sub
+
+    <Test>
     Public Sub ResizingSizesTheColumnsAndKeepsTheSize()
         Dim main = OpenMain()
         main.Size = New Drawing.Size(1000, 700)
