@@ -268,7 +268,8 @@ Friend Class Frm_TIFOption
 		End If
 		OKNGflag = False
 		' From here an error jumps to L1. That skips the end-of-run log line, the closing of this
-		' form and the re-enabling of the main menu items, while L2 still closes the log file.
+		' form and the closing message; L3 still restores the working directory and the menu
+		' items, and L2 closes the log file.
 		On Error GoTo L1
 		dummy = True
 		
@@ -276,8 +277,9 @@ Friend Class Frm_TIFOption
 			Src_temp = Frm_Main.ListView1.Items(k).Text
 			Src = Frm_Main.ListView1.Items(k).SubItems(1).Text
 			
-			' Rows with no folder in column 1 are not passed to Make_3D.
+			' Rows with no folder in column 1 are not passed to Make_3D, and get no mark.
 			If Trim(Src) = "" Then
+				NowPoint = -1
 				' パスを見て空なら特に何もしない。入っていたら、フォルダを作成or検出
 				If dummy = True Then
 				End If
@@ -344,14 +346,14 @@ Friend Class Frm_TIFOption
 			Retval = GetIniInfo.ShellExecute(0, "open", My.Application.Info.DirectoryPath & "\連続変換.log", "", "", 5)
 		End If
 		
+L3: 
 		If LRet = 6 Then
             swApplication.SetCurrentWorkingDirectory(IGESKAKUCHOU)
         End If
 		
 		' コマンドボタンを使用可能にする
 		On Error Resume Next
-		' Menu and toolbar items are enabled again only on the normal path. The jump to L1
-		' bypasses this block.
+		' Menu and toolbar items are enabled again after a run, whether it ended here or at L1.
 		With Frm_Main
 			.m22.Enabled = True
 			.m23.Enabled = True
@@ -370,7 +372,12 @@ L1:
 		End If
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 		If (Err.Number <> -2147417848) And (Err.Number <> 462) And (Err.Number <> -2147023170) And (Err.Number <> 0) Then
+			MsgBox(Err.Description, MsgBoxStyle.Critical)
 		End If
+		On Error GoTo -1
+		On Error Resume Next
+		Frm_Main.T_Msg.Visible = False
+		GoTo L3
 L2: 
 		FileClose(FileNo)
 		FS = Nothing

@@ -425,7 +425,7 @@ Friend Class Frm_初期画面
                 If Trim(ListView1.Items(lcntr).SubItems(1).Text) = "" Then
 
                     WrkSt2 = ListView1.Items(lcntr).Text
-                    WrkSt = ""
+                    WrkSt = WrkSt2
 
                 Else
                     WrkSt = ListView1.Items(lcntr).SubItems(1).Text & "\" & ListView1.Items(lcntr).Text
@@ -787,7 +787,7 @@ Friend Class Frm_初期画面
     ''' </summary>
     Private Sub LMouseUpSub1()
 
-        g_LoadSW1 = False
+        g_LoadSW = False
         If ListView1.Items.Count = 0 Then Exit Sub
 
         Dim lcnt As Integer

@@ -11,14 +11,14 @@ Module GetIniInfo
     '函数最后一个参数为Ini文件的绝对路径名.
     Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     '写入INI文件
-    '入力だけの文字列は LPStr で渡す（Mono は ByVal String を書き戻し、日本語でエラーになるため）
+    '入力だけの文字列は LPStr で渡す（Mono は ByVal String を書き戻し、日本語でエラーになるため。ShellExecute も同じ）
     Public Declare Function WritePrivateProfileString Lib "kernel32.dll" Alias "WritePrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpAppName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" _
         (ByVal hWnd As Integer, _
-            ByVal lpOperation As String, _
-            ByVal lpFile As String, _
-            ByVal lpParameters As String, _
-            ByVal lpDirectory As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpFile As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, _
             ByVal nShowCmd As Integer _
         ) As Integer
     Public Const INI_FileName As String = "SetDefault.ini"
@@ -102,7 +102,7 @@ Module GetIniInfo
                                   ByVal garValue As String, _
                                   ByVal garFileName As String) As Integer
 
-        WritePrivateProfileString(garSection, garKey, _
+        WriteValueString = WritePrivateProfileString(garSection, garKey, _
                     garValue, garFileName)
 
     End Function
@@ -110,13 +110,18 @@ Module GetIniInfo
     Public Sub fncLoginReadINI()
         g_strPDMWID = GetIniString("LogIn", "User", g_INIFile_P)
         g_strPDMWPW = GetIniString("LogIn", "Password", g_INIFile_P)
+        ' The password is kept encrypted for the user; a value kept before that is read as it is.
+        Try
+            g_strPDMWPW = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(g_strPDMWPW), Nothing, DataProtectionScope.CurrentUser))
+        Catch
+        End Try
         g_strPDMWHost = GetIniString("LogIn", "Host", g_INIFile_P)
 
     End Sub
     'ログインの設定を書き込みす
     Public Sub fncLoginWriteINI()
         WritePrivateProfileString("LogIn", "User", g_strPDMWID, g_INIFile_P)
-        WritePrivateProfileString("LogIn", "Password", g_strPDMWPW, g_INIFile_P)
+        WritePrivateProfileString("LogIn", "Password", Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(g_strPDMWPW), Nothing, DataProtectionScope.CurrentUser)), g_INIFile_P)
         WritePrivateProfileString("LogIn", "Host", g_strPDMWHost, g_INIFile_P)
     End Sub
 End Module

@@ -54,12 +54,14 @@ Partial Public Class SwAddin
 		key.SetValue(Nothing, 0)
 		key.SetValue("Description", att.Description)
 		key.SetValue("Title", att.Title)
+		key.Close()
 
 		skey = "Software\SolidWorks\AddInsStartup\{" + _
 							t.GUID.ToString + "}"
 		key = loc.CreateSubKey(skey)
 		' The startup flag goes under HKCU as a DWORD, so True is stored as 1.
 		key.SetValue(Nothing, att.LoadAtStartup, RegistryValueKind.DWord)
+		key.Close()
 
 
 	End Sub
@@ -124,6 +126,7 @@ Partial Public Class SwAddin
                 SpanTime = CDate(Format(My.Computer.Clock.LocalTime, _
                     "yyyy'/'MM'/'dd HH':'mm':'ss")) - BaseDate
                 If SpanTime.TotalSeconds >= 0.5 And SpanTime.TotalSeconds <= 30 Then
+                    dKey.Close()
                     Return False
                 End If
             End If
@@ -139,12 +142,14 @@ Partial Public Class SwAddin
             If Not dKey Is Nothing Then
                 dKey.SetValue("99", Format(My.Computer.Clock.LocalTime, _
                     "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                dKey.Close()
             Else
                 Dim sKey As RegistryKey
                 sKey = Registry.CurrentUser.CreateSubKey( _
                     "Software\CKIT\BTKIT0010100SWCK2010")
                 sKey.SetValue("99", Format(My.Computer.Clock.LocalTime, _
                     "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                sKey.Close()
             End If
             Return False
         End If
@@ -220,6 +225,7 @@ Partial Public Class SwAddin
                 ' 2010/04/01 ut003予備対応 2010/03/10 end
             End If
         End If
+        dkey1.Close()
 
         Return True
 
@@ -243,6 +249,7 @@ Partial Public Class SwAddin
             ' The kit is checked again at unload. If its DLL is now present, the licence items are
             ' left in place and the flag is cleared.
             rs1 = dKey.GetValue("06", "")
+            dKey.Close()
             If rs1 <> "" Then
                 If Dir(rs1 & "\PririmexSWCKit.dll") <> "" Then
                     g_AddinMenuSW = 0

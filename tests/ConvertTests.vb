@@ -167,6 +167,28 @@ Public Class ConvertTests
     End Sub
 
     <Test>
+    Public Sub ARowWithNoFolderIsSkippedUnmarked()
+        Dim main = MainWith("a.sldprt", "b.SLDASM")
+        main.ListView1.Items(0).SubItems(1).Text = ""
+        Convert(main, Sub(o) o.OP_5.PerformClick(), Dialogs.Press("No"))
+        CollectionAssert.AreEqual({"", "OK"}, Results(main))
+        StringAssert.Contains("変換正常終了", Dialogs.Seen(1))
+    End Sub
+
+    <Test>
+    Public Sub ACadErrorStopsTheRunAndGivesTheWindowBack()
+        Dim main = MainWith("a.sldprt", "b.SLDASM")
+        main.m22.Enabled = False
+        Dim before As String = App.GetCurrentWorkingDirectory()
+        AddHandler App.DocumentLoadNotify, Sub(title, path) Throw New Runtime.InteropServices.COMException("gone", -2147417848)
+        Convert(main, Sub(o) o.OP_5.PerformClick())
+        CollectionAssert.AreEqual({"", ""}, Results(main))
+        Assert.AreEqual(before, App.GetCurrentWorkingDirectory())
+        Assert.IsFalse(main.T_Msg.Visible)
+        Assert.IsTrue(main.m22.Enabled)
+    End Sub
+
+    <Test>
     Public Sub SavingBesideTheSourcesUsesEachRowsFolderAndNeedsOne()
         Dim main = MainWith("a.sldprt", "sub/e.sldprt")
         main.SaveCheck.Checked = True

@@ -25,6 +25,30 @@ Public Class ServicesTests
     End Sub
 
     <Test>
+    Public Sub LoginSettingsKeepThePasswordUnreadableInTheirFile()
+        Dim main = OpenMain()
+        Dim file As String = Path.Combine(My.Application.Info.DirectoryPath, "PDMW_Property_P.ini")
+        IO.File.WriteAllText(file, "[LogIn]" & vbCrLf & "Password=old" & vbCrLf)
+        Dim shown As New List(Of String)
+        Dialogs.Answer(Sub(f)
+                           Dim login = CType(f, frmLogin2)
+                           shown.Add(login.txtPW.Text)
+                           login.txtUser.Text = "user1"
+                           login.txtPW.Text = "pass-word"
+                           login.cmdOK.PerformClick()
+                       End Sub)
+        main.m4.PerformClick()
+        Dialogs.Answer(Sub(f)
+                           shown.Add(CType(f, frmLogin2).txtPW.Text)
+                           CType(f, frmLogin2).cmdCancel.PerformClick()
+                       End Sub)
+        main.m4.PerformClick()
+        StringAssert.Contains("User=user1", IO.File.ReadAllText(file))
+        StringAssert.DoesNotContain("pass-word", IO.File.ReadAllText(file))
+        CollectionAssert.AreEqual({"old", "pass-word"}, shown)
+    End Sub
+
+    <Test>
     Public Sub FolderAddSearchesSubfoldersOnlyOnYes()
         Dim main = OpenMain()
         main.FolderBrowserDialog1.SelectedPath = Work
