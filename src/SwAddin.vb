@@ -42,15 +42,15 @@ Partial Public Class SwAddin
 		entries = System.Attribute.GetCustomAttributes(GetType(SwAddin), GetType(SwAddinAttribute))
 		If (entries.Length > 0) Then att = entries(0)
 
-		Dim ora As RegistryKey = Registry.LocalMachine
-		Dim loc As RegistryKey = Registry.CurrentUser
+		Dim hklm As RegistryKey = Registry.LocalMachine
+		Dim hkcu As RegistryKey = Registry.CurrentUser
 
 		Dim skey As String = "SOFTWARE\SolidWorks\Addins\{" + _
 							t.GUID.ToString + "}"
 
 		' The default value 0 and the attribute's Description and Title go under HKLM, which needs
 		' write rights there.
-		key = ora.CreateSubKey(skey)
+		key = hklm.CreateSubKey(skey)
 		key.SetValue(Nothing, 0)
 		key.SetValue("Description", att.Description)
 		key.SetValue("Title", att.Title)
@@ -58,7 +58,7 @@ Partial Public Class SwAddin
 
 		skey = "Software\SolidWorks\AddInsStartup\{" + _
 							t.GUID.ToString + "}"
-		key = loc.CreateSubKey(skey)
+		key = hkcu.CreateSubKey(skey)
 		' The startup flag goes under HKCU as a DWORD, so True is stored as 1.
 		key.SetValue(Nothing, att.LoadAtStartup, RegistryValueKind.DWord)
 		key.Close()
@@ -69,16 +69,16 @@ Partial Public Class SwAddin
 	<ComUnregisterFunction()> _
 	Public Shared Sub UnregisterFunction(ByVal t As Type)
 
-		Dim ora As RegistryKey = Registry.LocalMachine
-		Dim loc As RegistryKey = Registry.CurrentUser
+		Dim hklm As RegistryKey = Registry.LocalMachine
+		Dim hkcu As RegistryKey = Registry.CurrentUser
 
 		Dim skey As String = "SOFTWARE\SolidWorks\Addins\{" + _
 							t.GUID.ToString + "}"
 		' DeleteSubKey throws when the key is absent, so a second unregister fails here.
-		ora.DeleteSubKey(skey)
+		hklm.DeleteSubKey(skey)
 		skey = "Software\SolidWorks\AddInsStartup\{" + _
 							t.GUID.ToString + "}"
-		loc.DeleteSubKey(skey)
+		hkcu.DeleteSubKey(skey)
 
 	End Sub
 
@@ -98,10 +98,10 @@ Partial Public Class SwAddin
         iSwApp.SetAddinCallbackInfo(0, Me, addinID)
 
         'SolidWorksバージョンチェック (2022～2024)
-        Dim RevRev As String = iSwApp.RevisionNumber()
+        Dim RevisionText As String = iSwApp.RevisionNumber()
         ' Val reads the leading digits of the revision string, e.g. "31.2.0" gives 31, and returns
         ' 0 for a non-numeric start, which falls outside the accepted range.
-        Dim Revision As Double = Val(Left(RevRev, 2))
+        Dim Revision As Double = Val(Left(RevisionText, 2))
         g_SWVer = Revision
 
         'SW2022～2024以外で起動不能とする
@@ -190,14 +190,14 @@ Partial Public Class SwAddin
         g_AddinMenuSW = 1
         ' The count is 0 when the collection kit menu does not exist, and the loop is then
         ' skipped.
-        Dim menuCount As Integer = CInt(iSwApp.Frame().GetSubMenuCount(CType(swDocumentTypes_e.swDocNONE, Object), "ｺﾚｸｼｮﾝｷｯﾄ"))
+        Dim menuCount As Integer = iSwApp.Frame().GetSubMenuCount(swDocumentTypes_e.swDocNONE, "ｺﾚｸｼｮﾝｷｯﾄ")
         'MenuCountが０の場合、スルーして下の処理を続行する
         If menuCount > 0 Then
-            Dim arrayemnu1 As Object = CType(iSwApp.Frame().GetSubMenus(CType(swDocumentTypes_e.swDocNONE, Object), "ｺﾚｸｼｮﾝｷｯﾄ"), Object)
+            Dim subMenus As Object = iSwApp.Frame().GetSubMenus(swDocumentTypes_e.swDocNONE, "ｺﾚｸｼｮﾝｷｯﾄ")
             For xx As Integer = 0 To menuCount - 1
                 ' If a licence-return item already exists, this add-in neither adds nor later
                 ' removes its own.
-                If arrayemnu1(xx) = "ライセンス返却" Then
+                If subMenus(xx) = "ライセンス返却" Then
                     g_AddinMenuSW = 0
                     Exit For
                 End If
