@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports SolidWorks.Interop.sldworks
+Imports SolidWorks.Interop.swconst
 
 ''' <summary>
 ''' What the add-in's parts share: the CAD application given to ConnectToSW, the main window and
@@ -44,9 +45,9 @@ Module ConvertFile
 
         Try
             If UCase(Right(Dst, 7)) = ".SLDPRT" Then
-                swDoc = swApplication.OpenDoc6(Dst, 1, 1, "", lErr, lWarn)
+                swDoc = swApplication.OpenDoc6(Dst, swDocumentTypes_e.swDocPART, 1, "", lErr, lWarn)
             Else
-                swDoc = swApplication.OpenDoc6(Dst, 2, 1, "", lErr, lWarn)
+                swDoc = swApplication.OpenDoc6(Dst, swDocumentTypes_e.swDocASSEMBLY, 1, "", lErr, lWarn)
                 If Dstyle = ".eprt" Then Dstyle = ".easm"
             End If
             If Not swDoc Is Nothing Then

@@ -40,8 +40,7 @@ Friend Class Frm_初期画面
         ' The save folder and the check state are written back only while swApplication is set.
         ' The value is "1" or "0", which Shown reads back, where only "1" ticks the box.
         If swApplication Is Nothing = False Then
-            Dim TypStr As String = Text1.Text
-            WriteValueString("SetSave", "SavePath", TypStr, My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            WriteValueString("SetSave", "SavePath", Text1.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
 
             WriteValueString("SetSave", "SaveCheck", If(SaveCheck.Checked, "1", "0"), My.Application.Info.DirectoryPath & "\SetDefault.ini")
 
@@ -91,9 +90,8 @@ Friend Class Frm_初期画面
         End If
         Dim Msg, Style, Title, Response
         Msg = "全リストをクリアしますか"    ' フィールドを定義します。
-        ' 36 is Yes/No buttons (4) plus the question icon (32), so Response is only ever Yes or
-        ' No.
-        Style = 36
+        ' Yes/No buttons with the question icon, so Response is only ever Yes or No.
+        Style = MsgBoxStyle.YesNo + MsgBoxStyle.Question
         Title = "新規"    ' フィールドを定義します。
         Response = MsgBox(Msg, Style, Title)
         If Response = MsgBoxResult.Yes Then    ' ユーザーからの応答を評価します。
@@ -125,13 +123,13 @@ Friend Class Frm_初期画面
 
         Dim lcntr As Integer
 
-        Dim NurSt As String
-        NurSt = ""
-        Dim StatSt As String
-        StatSt = ""
+        Dim NameSt As String
+        NameSt = ""
+        Dim FolderSt As String
+        FolderSt = ""
 
-        Dim VnaSt As String
-        VnaSt = ""
+        Dim SizeSt As String
+        SizeSt = ""
 
         On Error Resume Next
 
@@ -167,12 +165,11 @@ Friend Class Frm_初期画面
             Vari = Microsoft.VisualBasic.Left(Vari, Len(Vari) - 4)
 
 
-            Dim ItemCount As Integer = ListView1.Items.Count()
             If ListView1.Items.Count <> 0 Then
                 Dim Msg, Style, Title, Response
 
                 Msg = "現在のリストに追加しますか"    ' フィールドを定義します。
-                Style = 36   ' フィールドを定義します。
+                Style = MsgBoxStyle.YesNo + MsgBoxStyle.Question   ' フィールドを定義します。
                 Title = "リスト読込"    ' フィールドを定義します。
                 Response = MsgBox(Msg, Style, Title)
                 ' No replaces the current list, and the label then shows the file's set name. Yes
@@ -201,24 +198,24 @@ Friend Class Frm_初期画面
             ' Each record is three quoted fields: file name, folder and size text, in the order
             ' m14_Click writes them. The result column is not stored.
             While (Not (EOF(Filenum)))
-                Input(Filenum, NurSt)
-                Input(Filenum, StatSt)
-                Input(Filenum, VnaSt)
+                Input(Filenum, NameSt)
+                Input(Filenum, FolderSt)
+                Input(Filenum, SizeSt)
 
                 ' Image 1 of ImageList1 is used for every row. A new item has only its text
                 ' subitem, so the Insert branches below normally run.
-                PropLis1 = ListView1.Items.Add(NurSt, 1)
+                PropLis1 = ListView1.Items.Add(NameSt, 1)
 
                 If PropLis1.SubItems.Count > 1 Then
-                    PropLis1.SubItems(1).Text = StatSt
+                    PropLis1.SubItems(1).Text = FolderSt
                 Else
-                    PropLis1.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, StatSt))
+                    PropLis1.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, FolderSt))
                 End If
 
                 If PropLis1.SubItems.Count > 2 Then
-                    PropLis1.SubItems(2).Text = VnaSt
+                    PropLis1.SubItems(2).Text = SizeSt
                 Else
-                    PropLis1.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, VnaSt))
+                    PropLis1.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SizeSt))
                 End If
 
                 lcntr = lcntr + 1
@@ -339,7 +336,6 @@ Friend Class Frm_初期画面
             Exit Sub
         End If
 
-        Dim wSelectQuery As System.Management.ObjectQuery
         Dim Win32_OperatingSystem As System.Management.ManagementClass
 
         Dim Instances As System.Management.ManagementObjectCollection    '(1)
@@ -354,19 +350,17 @@ Friend Class Frm_初期画面
         For Each Instance In Instances    '(5)
             OS_Name = CStr(Instance.Item("Caption"))
         Next
-        Dim FrmSet As Frm_TIFOption
-        FrmSet = Frm_Set
 
         ' IndexOf must be > 0, so "10 " has to follow other text, as in "Windows 10 Pro". Any
         ' other caption gets the smaller 420x480 layout.
         If OS_Name.IndexOf("10 ") > 0 Then
-            FrmSet.Width = 540
-            FrmSet.Height = 600
-            FrmSet.Frame2.Left = 30
+            Frm_Set.Width = 540
+            Frm_Set.Height = 600
+            Frm_Set.Frame2.Left = 30
 
         Else
-            FrmSet.Width = 420
-            FrmSet.Height = 480
+            Frm_Set.Width = 420
+            Frm_Set.Height = 480
         End If
 
 
@@ -377,8 +371,6 @@ Friend Class Frm_初期画面
 
     Public Sub m17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m17.Click
 
-        Dim ErrFlg As Boolean
-        Dim WrkSt2 As String
         Dim WrkSt As String
         WrkSt = ""
 
@@ -387,17 +379,13 @@ Friend Class Frm_初期画面
         Dim lcntr As Integer
 
         Dim aFCnt As Integer
-        Dim aFCbk As Object
 
         aFCnt = 0
 
-        ErrFlg = True
         Dim dmy1, dmy As Integer
 
 
         Dim ret As Object
-
-        ret = CreateObject("Scripting.FileSystemObject")
 
         If ListView1.Items.Count = 0 Then
             Exit Sub
@@ -424,8 +412,7 @@ Friend Class Frm_初期画面
 
                 If Trim(ListView1.Items(lcntr).SubItems(1).Text) = "" Then
 
-                    WrkSt2 = ListView1.Items(lcntr).Text
-                    WrkSt = WrkSt2
+                    WrkSt = ListView1.Items(lcntr).Text
 
                 Else
                     WrkSt = ListView1.Items(lcntr).SubItems(1).Text & "\" & ListView1.Items(lcntr).Text
@@ -440,9 +427,9 @@ Friend Class Frm_初期画面
                 ' Only names ending in ".SLDPRT" (any case) open as type 1, a part. Everything
                 ' else opens as type 2, an assembly. Option 1 opens silently.
                 If UCase(Microsoft.VisualBasic.Right(WrkSt, 7)) = ".SLDPRT" Then
-                    swDoc = swApplication.OpenDoc6(WrkSt, 1, 1, "", dmy1, dmy)
+                    swDoc = swApplication.OpenDoc6(WrkSt, swDocumentTypes_e.swDocPART, 1, "", dmy1, dmy)
                 Else
-                    swDoc = swApplication.OpenDoc6(WrkSt, 2, 1, "", dmy1, dmy)
+                    swDoc = swApplication.OpenDoc6(WrkSt, swDocumentTypes_e.swDocASSEMBLY, 1, "", dmy1, dmy)
                 End If
 
                 If swDoc Is Nothing Then
@@ -599,7 +586,7 @@ Friend Class Frm_初期画面
             StartSearch = fs.GetFolder(Str)
 
             If Not StartSearch Is Nothing Then
-                sFolderSearch2((StartSearch))
+                sFolderSearch2(StartSearch)
             End If
 
             If ListView1.Items.Count <> 0 Then
@@ -666,7 +653,7 @@ Friend Class Frm_初期画面
             With myFolder
                 If .SubFolders.Count > 0 Then
                     For Each SbFolder In .SubFolders
-                        sFolderSearch2((SbFolder))
+                        sFolderSearch2(SbFolder)
                     Next
                 End If
             End With
@@ -678,7 +665,6 @@ Friend Class Frm_初期画面
     End Sub
     Public Sub m22_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m22.Click
 
-        Dim Str As String
         Dim i As Integer
         On Error Resume Next
         i = 0
@@ -686,7 +672,6 @@ Friend Class Frm_初期画面
         ' rows 0 and 1 selected, both are removed at index 0.
         Do While i <= ListView1.Items.Count - 1
             If ListView1.Items(i).Selected = True Then
-                Str = ListView1.Items(i).Text
                 ListView1.Items.RemoveAt(i)
             Else
                 i = i + 1

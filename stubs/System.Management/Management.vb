@@ -4,9 +4,6 @@ Imports System.IO
 
 Namespace System.Management
 
-    Public Class ObjectQuery
-    End Class
-
     Public Class ManagementObject
         Private ReadOnly m_Properties As Dictionary(Of String, Object)
 
