@@ -22,7 +22,7 @@ Friend Class Frm_TIFOption
 	''' </summary>
 	Private Sub Ch_Solid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ch_Solid.CheckedChanged
 		'チェック状態が変更された
-		If Me.Ch_Solid.CheckState = 0 Then
+		If Me.Ch_Solid.CheckState = CheckState.Unchecked Then
 			Me.Cmb_Solid.Enabled = False
 			Me.Cmb_Surface.Enabled = False
 		Else
@@ -33,7 +33,7 @@ Friend Class Frm_TIFOption
 	''' <summary>
 	''' OP_CheckedChanged switches panels only after this flag is set.
 	''' </summary>
-	Private Sub Frm_TIFオプション_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub Frm_TIFOption_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ConvertFile.g_LoadSW = True
     End Sub
 
@@ -112,7 +112,7 @@ Friend Class Frm_TIFOption
 		Dim Str_Rst As String
 		Dim result As Object
 		
-        Dim IGESKAKUCHOU As String = ""
+        Dim SavedWorkDir As String = ""
         Dim OKNGflag As Boolean
 		Dim Dsc_temp As String
 		Dim dummy As Boolean
@@ -162,7 +162,7 @@ Friend Class Frm_TIFOption
 			Dstyle = ".igs"
             ' The current working directory is saved before it is pointed at the output folder,
             ' and it is put back near the end of the normal path.
-            IGESKAKUCHOU = swApplication.GetCurrentWorkingDirectory()
+            SavedWorkDir = swApplication.GetCurrentWorkingDirectory()
             swApplication.SetCurrentWorkingDirectory(Dsc)
 		ElseIf OP_6.Checked = True Then 'eDrawings
 			LRet = 7
@@ -342,13 +342,12 @@ Friend Class Frm_TIFOption
 			result = MsgBox("変換正常終了" & Chr(13) & "変換ログを表示しますか？", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "終了通知")
 		End If
 		If result = MsgBoxResult.Yes Then
-			Dim Retval As Integer
-			Retval = GetIniInfo.ShellExecute(0, "open", My.Application.Info.DirectoryPath & "\連続変換.log", "", "", 5)
+			GetIniInfo.ShellExecute(0, "open", My.Application.Info.DirectoryPath & "\連続変換.log", "", "", 5)
 		End If
 		
 L3: 
 		If LRet = 6 Then
-            swApplication.SetCurrentWorkingDirectory(IGESKAKUCHOU)
+            swApplication.SetCurrentWorkingDirectory(SavedWorkDir)
         End If
 		
 		' コマンドボタンを使用可能にする
@@ -390,12 +389,9 @@ L2:
     ''' other formats keep their previous values. SavePath is written for every code.
     ''' </summary>
     Private Sub SetINI(ByVal i As Short)
-        Dim Res1 As String
-
-        Res1 = Frm_Main.Text1.Text
-        GetIniInfo.WriteValueString("SetSave", "SavePath", Res1, My.Application.Info.DirectoryPath & "\SetDefault.ini")
+        GetIniInfo.WriteValueString("SetSave", "SavePath", Frm_Main.Text1.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
         If i = 6 Then
-            GetIniInfo.WriteValueString("Option", "Format3D", CStr(6), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            GetIniInfo.WriteValueString("Option", "Format3D", "6", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             ' CStr of a CheckState writes its number: unchecked "0", checked "1", indeterminate
             ' "2". Shown reads these back through CDbl.
             GetIniInfo.WriteValueString("Option", "IGESChk1", CStr(Me.Ch_Solid.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
@@ -410,16 +406,16 @@ L2:
             GetIniInfo.WriteValueString("Option", "IGESCmb2", Me.Cmb_Wire.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
             GetIniInfo.WriteValueString("Option", "IGESCmb3", Me.Cmb_Surface.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
         ElseIf i = 8 Then
-            GetIniInfo.WriteValueString("Option", "Format3D", CStr(8), My.Application.Info.DirectoryPath & "\SetDefault.ini")
-            GetIniInfo.WriteValueString("Option", "PARAVER", CStr(Me.ParaVerC.Text), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            GetIniInfo.WriteValueString("Option", "Format3D", "8", My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            GetIniInfo.WriteValueString("Option", "PARAVER", Me.ParaVerC.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
             GetIniInfo.WriteValueString("Option", "PARAC", CStr(Me.PARACK.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
         ElseIf i = 9 Then
-            GetIniInfo.WriteValueString("Option", "Format3D", CStr(9), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            GetIniInfo.WriteValueString("Option", "Format3D", "9", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             GetIniInfo.WriteValueString("Option", "STEPVER", Me.Cb_StepV.Text, My.Application.Info.DirectoryPath & "\SetDefault.ini")
             If Me.OBStep1.Checked = True Then
-                GetIniInfo.WriteValueString("Option", "STEPF", CStr(1), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+                GetIniInfo.WriteValueString("Option", "STEPF", "1", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             Else
-                GetIniInfo.WriteValueString("Option", "STEPF", CStr(2), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+                GetIniInfo.WriteValueString("Option", "STEPF", "2", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             End If
             GetIniInfo.WriteValueString("Option", "STEPC", CStr(Me.CKStep.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
             GetIniInfo.WriteValueString("Option", "STEPC1", CStr(Me.CkStep1.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
@@ -427,7 +423,7 @@ L2:
             GetIniInfo.WriteValueString("Option", "STEPC3", CStr(Me.CkStep3.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
             GetIniInfo.WriteValueString("Option", "STEPC4", CStr(Me.CkStep4.CheckState), My.Application.Info.DirectoryPath & "\SetDefault.ini")
         ElseIf i = 7 Then
-            GetIniInfo.WriteValueString("Option", "Format3D", CStr(7), My.Application.Info.DirectoryPath & "\SetDefault.ini")
+            GetIniInfo.WriteValueString("Option", "Format3D", "7", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             If Me.eDrawCk31.Checked = True Then
                 GetIniInfo.WriteValueString("Option", "EDrawOpt1", "1", My.Application.Info.DirectoryPath & "\SetDefault.ini")
             Else
@@ -515,51 +511,51 @@ L2:
         ok = swApplication.SetUserPreferenceIntegerValue(84, iges_select_type)
 
         ' g_Mono is set together with preference 109, so both always hold the same choice.
-        If Me.Ch_Mono.CheckState = 0 Then
+        If Me.Ch_Mono.CheckState = CheckState.Unchecked Then
             g_Mono = False
             swApplication.SetUserPreferenceToggle(109, False)
         Else
             g_Mono = True
             swApplication.SetUserPreferenceToggle(109, True)
         End If
-        If Me.Ch_Wire.CheckState = 0 Then
+        If Me.Ch_Wire.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(186, False)
         Else
             swApplication.SetUserPreferenceToggle(186, True)
         End If
 
-        If Me.Ch_3DEX.CheckState = 0 Then
+        If Me.Ch_3DEX.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(185, False)
         Else
             swApplication.SetUserPreferenceToggle(185, True)
         End If
 
-        If Me.Ch_SkEX.CheckState = 0 Then
+        If Me.Ch_SkEX.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(108, False)
         Else
             swApplication.SetUserPreferenceToggle(108, True)
         End If
 
-        If Me.Ch_Solid.CheckState = 0 Then
+        If Me.Ch_Solid.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(184, False)
         Else
             swApplication.SetUserPreferenceToggle(184, True)
         End If
 
-        If Me.Ch_Flat.CheckState = 0 Then
+        If Me.Ch_Flat.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(110, False)
         Else
             swApplication.SetUserPreferenceToggle(110, True)
         End If
 
         ' Ch_Trim drives two preferences, 107 here and 568 below, so both always change together.
-        If Me.Ch_Trim.CheckState = 0 Then
+        If Me.Ch_Trim.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(107, False)
         Else
             swApplication.SetUserPreferenceToggle(107, True)
         End If
 
-        If Me.Ch_Trim.CheckState = 0 Then
+        If Me.Ch_Trim.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(568, False)
         Else
             swApplication.SetUserPreferenceToggle(568, True)
@@ -609,13 +605,13 @@ L2:
         End If
     End Sub
     Sub OptionCheck33()
-        Dim bersion As Short
+        Dim ParaVersion As Short
         ' ParaVerC is bound to DictionaryEntry items with ValueMember "Value", so SelectedValue is
         ' the enum member of the chosen version, not its display text.
-        bersion = CType(Me.ParaVerC.SelectedValue, Short)
-        ok = swApplication.SetUserPreferenceIntegerValue(89, bersion) '89
+        ParaVersion = CType(Me.ParaVerC.SelectedValue, Short)
+        ok = swApplication.SetUserPreferenceIntegerValue(89, ParaVersion) '89
 
-        If Me.PARACK.CheckState = 0 Then
+        If Me.PARACK.CheckState = CheckState.Unchecked Then
             swApplication.SetUserPreferenceToggle(12, False)
         Else
             swApplication.SetUserPreferenceToggle(12, True)
@@ -740,7 +736,7 @@ L2:
         End If
     End Sub
     Private Sub Ch_Wire_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ch_Wire.CheckedChanged
-        If Me.Ch_Wire.CheckState = 0 Then
+        If Me.Ch_Wire.CheckState = CheckState.Unchecked Then
             Me.Cmb_Wire.Enabled = False
         Else
             Me.Cmb_Wire.Enabled = True
@@ -804,11 +800,11 @@ L2:
         Me.Cmb_Wire.Text = iTmp(8)
         Me.Cmb_Surface.Text = iTmp(9)
 
-        If Me.Ch_Solid.CheckState = 0 Then
+        If Me.Ch_Solid.CheckState = CheckState.Unchecked Then
             Me.Cmb_Solid.Enabled = False
             Me.Cmb_Surface.Enabled = False
         End If
-        If Me.Ch_Wire.CheckState = 0 Then
+        If Me.Ch_Wire.CheckState = CheckState.Unchecked Then
             Me.Cmb_Wire.Enabled = False
         End If
         Dim Stmp2 As String
