@@ -10,7 +10,7 @@ Friend Class frmLogin2
 
 
         ' The settings file is looked up in the directory the add-in runs from.
-        g_INIFile_P = My.Application.Info.DirectoryPath & "\\PDMW_Property_P.ini"
+        g_INIFile_P = My.Application.Info.DirectoryPath & "\PDMW_Property_P.ini"
 		 Call fncLoginReadINI()
 		
 		txtUser.Text = g_strPDMWID
@@ -46,9 +46,8 @@ L0:
 	
 	Private Sub txtUser_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtUser.KeyUp
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
-		 ' Enter (13) moves focus from user to password to vault to the save button.
-		 If KeyCode = 13 Then 
+		 ' Enter moves focus from user to password to vault to the save button.
+		 If KeyCode = Keys.Return Then 
 			txtPW.Focus
 			txtPW.SelectionLength =Len(txtPW.Text)
 		End If 
@@ -56,8 +55,7 @@ L0:
 	
 	Private Sub txtPW_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPW.KeyUp
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
-		 If KeyCode = 13 Then 
+		 If KeyCode = Keys.Return Then 
 			txtVault.Focus
 			txtVault.SelectionLength = Len(txtVault.Text)
 		End If 
@@ -65,8 +63,7 @@ L0:
 	
 	Private Sub txtVault_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtVault.KeyUp
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
-		If KeyCode = 13 Then 
+		If KeyCode = Keys.Return Then 
 			cmdOK.Focus
 		End If 
 	End Sub
